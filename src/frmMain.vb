@@ -122,8 +122,9 @@ Public Class frmMain
         Dim lngFileLength As Long
         Try
             If strError <> "" Then
-                ' Messages about a file used by another process are neither shown nor logged.
-                If strError.Contains("because it is being used by another process.") Then Exit Try
+                ' Messages about a file used by another process are neither shown nor logged; they
+                ' are cleared so that later messages still show.
+                If strError.Contains("because it is being used by another process.") Then strError = "" : Exit Try
                 With lblError
                     .Text = Now() & vbNewLine & strError & vbNewLine & .Text
                     ' Newest message first; text past 2000 characters is dropped.

@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Security.Cryptography
-Imports System.Text
-
 Module modShared
     ' Purpose : Members shared by the program: the data folder, the error message, the IN USE marker,
     ' file helpers, the password encryption and the tracker data that Tracker Monitor writes.
@@ -120,10 +116,10 @@ Module modShared
     ''' </summary>
     Public Function EncryptString(strCalledFrom As String, strIn As String, ByRef strOut As String) As Boolean
         Try
-            Using AesCrypto As Aes = Aes.Create()
+            Using AesCrypto As Security.Cryptography.Aes = Security.Cryptography.Aes.Create()
                 AesCrypto.Key = bytKey
                 AesCrypto.GenerateIV()
-                Dim bytIn() As Byte = Encoding.UTF8.GetBytes(strIn)
+                Dim bytIn() As Byte = Text.Encoding.UTF8.GetBytes(strIn)
                 Dim bytCipher() As Byte = AesCrypto.CreateEncryptor().TransformFinalBlock(bytIn, 0, bytIn.Length)
                 strOut = Convert.ToBase64String(AesCrypto.IV.Concat(bytCipher).ToArray())
             End Using
@@ -136,10 +132,10 @@ Module modShared
     Public Function DecryptString(strCalledFrom As String, strIn As String, ByRef strOut As String) As Boolean
         Try
             Dim bytIn() As Byte = Convert.FromBase64String(strIn)
-            Using AesCrypto As Aes = Aes.Create()
+            Using AesCrypto As Security.Cryptography.Aes = Security.Cryptography.Aes.Create()
                 AesCrypto.Key = bytKey
                 AesCrypto.IV = bytIn.Take(16).ToArray()
-                strOut = Encoding.UTF8.GetString(AesCrypto.CreateDecryptor().TransformFinalBlock(bytIn, 16, bytIn.Length - 16))
+                strOut = Text.Encoding.UTF8.GetString(AesCrypto.CreateDecryptor().TransformFinalBlock(bytIn, 16, bytIn.Length - 16))
             End Using
             Return True
         Catch ex As Exception
