@@ -166,10 +166,64 @@ Module modShared
                     strTitles &= ProcessItem.MainWindowTitle & vbTab
                 End If
             Next 'ProcessItem
+            ' Under Mono on X, Process gives no window titles; the X server's shown windows do.
+            If strTitles = "" AndAlso Environment.OSVersion.Platform = PlatformID.Unix Then
+                Dim ptrDisplay As IntPtr = XOpenDisplay(IntPtr.Zero)
+                If ptrDisplay <> IntPtr.Zero Then
+                    strTitles = GetXWindowTitles(ptrDisplay, XDefaultRootWindow(ptrDisplay))
+                    XCloseDisplay(ptrDisplay)
+                End If
+            End If
             Return True
         Catch ex As Exception
             Return AddError(strCalledFrom, ex)
         End Try
+    End Function
+
+    Private Structure structXWindowAttributes
+        Dim x, y, width, height, border_width, depth As Integer
+        Dim visual, root As IntPtr
+        Dim [class], bit_gravity, win_gravity, backing_store As Integer
+        Dim backing_planes, backing_pixel As IntPtr
+        Dim save_under As Integer
+        Dim colormap As IntPtr
+        Dim map_installed, map_state As Integer
+        Dim all_event_masks, your_event_mask, do_not_propagate_mask As IntPtr
+        Dim override_redirect As Integer
+        Dim screen As IntPtr
+    End Structure
+
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (ptrName As IntPtr) As IntPtr
+    Private Declare Function XDefaultRootWindow Lib "libX11.so.6" (ptrDisplay As IntPtr) As IntPtr
+    Private Declare Function XQueryTree Lib "libX11.so.6" (ptrDisplay As IntPtr, ptrWindow As IntPtr, ByRef ptrRoot As IntPtr, ByRef ptrParent As IntPtr, ByRef ptrChildren As IntPtr, ByRef intCount As Integer) As Integer
+    Private Declare Function XGetWindowAttributes Lib "libX11.so.6" (ptrDisplay As IntPtr, ptrWindow As IntPtr, ByRef Attributes As structXWindowAttributes) As Integer
+    Private Declare Function XFetchName Lib "libX11.so.6" (ptrDisplay As IntPtr, ptrWindow As IntPtr, ByRef ptrName As IntPtr) As Integer
+    Private Declare Function XFree Lib "libX11.so.6" (ptrData As IntPtr) As Integer
+    Private Declare Function XCloseDisplay Lib "libX11.so.6" (ptrDisplay As IntPtr) As Integer
+
+    ''' <summary>
+    ''' The titles of the shown (map_state IsViewable) children of ptrWindow, each followed by a tab. An
+    ''' untitled one, such as a window manager's frame, is searched for the titled window inside it.
+    ''' </summary>
+    Private Function GetXWindowTitles(ptrDisplay As IntPtr, ptrWindow As IntPtr) As String
+        Dim ptrRoot, ptrParent, ptrChildren, ptrChild, ptrName As IntPtr
+        Dim intCount As Integer
+        Dim Attributes As New structXWindowAttributes
+        Dim strTitles As String = ""
+        If XQueryTree(ptrDisplay, ptrWindow, ptrRoot, ptrParent, ptrChildren, intCount) = 0 Then Return ""
+        For intI = 0 To intCount - 1
+            ptrChild = Runtime.InteropServices.Marshal.ReadIntPtr(ptrChildren, intI * IntPtr.Size)
+            If XGetWindowAttributes(ptrDisplay, ptrChild, Attributes) <> 0 AndAlso Attributes.map_state = 2 Then
+                If XFetchName(ptrDisplay, ptrChild, ptrName) <> 0 AndAlso ptrName <> IntPtr.Zero Then
+                    strTitles &= Runtime.InteropServices.Marshal.PtrToStringAnsi(ptrName) & vbTab
+                    XFree(ptrName)
+                Else
+                    strTitles &= GetXWindowTitles(ptrDisplay, ptrChild)
+                End If
+            End If
+        Next 'intI
+        If ptrChildren <> IntPtr.Zero Then XFree(ptrChildren)
+        Return strTitles
     End Function
 
     ''' <summary>strAllUnits = the sub-folders of strPath that hold Fields.txt, each followed by a tab.</summary>
