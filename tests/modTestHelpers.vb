@@ -42,4 +42,31 @@ Module modTestHelpers
                           "boss@example.com /Unit1 ALERT Door open /Mon Tue @0830 /Mon Tue @1700" & vbCrLf)
     End Sub
 
+    ''' <summary>Tracker Monitor's stand-in, started in the data folder, once its window is shown.</summary>
+    Function StartTrackerMonitor(strFolder As String) As Process
+        Dim strTitles As String = ""
+        Dim TrackerMonitor As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TrackerMonitor.exe") & """") With {.WorkingDirectory = strFolder, .UseShellExecute = False})
+        Assert.True(WaitFor(Function() GetProcessWindowTitles("test", strTitles) AndAlso strTitles.Contains("Tracker Monitor v") AndAlso Directory.GetFiles(strFolder, "IN USE- Tracker Monitor*").Length = 1, 30))
+        Return TrackerMonitor
+    End Function
+
+    ''' <summary>The local SMTP server (Debian's python3-aiosmtpd), storing mails in the maildir strMaildir; returns its port.</summary>
+    Function StartSmtpServer(strMaildir As String, ByRef SmtpServer As Process) As Integer
+        Dim Listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Listener.Start()
+        Dim intPort As Integer = CType(Listener.LocalEndpoint, Net.IPEndPoint).Port
+        Listener.Stop()
+        SmtpServer = Process.Start(New ProcessStartInfo("/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:" & intPort & " -c aiosmtpd.handlers.Mailbox """ & strMaildir & """") With {.UseShellExecute = False})
+        Assert.True(WaitFor(Function()
+                                Try
+                                    Using Client As New Net.Sockets.TcpClient("127.0.0.1", intPort)
+                                    End Using
+                                    Return True
+                                Catch ex As Exception
+                                    Return False
+                                End Try
+                            End Function, 30))
+        Return intPort
+    End Function
+
 End Module
