@@ -3,7 +3,6 @@ Module modShared
     ' file helpers, the password encryption and the tracker data that Tracker Monitor writes.
     ' Each helper takes strCalledFrom first; on an exception it adds "strCalledFrom: message" to
     ' strError and returns False.
-    Private Const MODULENAME As String = "modShared"
 
     ''' <summary>The folder the program runs in (the data folder), with a trailing "\".</summary>
     Public strCurrentDirectory As String = Directory.GetCurrentDirectory & "\"
