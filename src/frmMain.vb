@@ -570,8 +570,9 @@ Public Class frmMain
                         For Each structAlertItem In structAlerts
                             ' Matching is by subject prefix. A cmbAlerts entry is the unit name, a
                             ' space, then the Fields.txt text from "ALERT" on, which is how the
-                            ' subject begins after the unit is inserted before "ALERT".
-                            If MessageSMTP.Subject.StartsWith(structAlertItem.strAlert) Then
+                            ' subject begins after the unit is inserted before "ALERT". The empty
+                            ' slot 0 of an Alerts.txt with no subscription lines matches nothing.
+                            If structAlertItem.strAlert <> "" AndAlso MessageSMTP.Subject.StartsWith(structAlertItem.strAlert) Then
                                 blnAlertTriggerTime = False
                                 ' Encodes now the same way as intFrom and intTo. DayOfWeek counts
                                 ' Sunday as 0, so adding 1 lines it up with Sun = 1. Example:
@@ -596,6 +597,9 @@ Public Class frmMain
                                             Exit For
                                         End If
                                     Else
+                                        ' The last window runs past Saturday into next week, so a
+                                        ' time before its start is taken one week later.
+                                        If intTimeNOWddhhmm < structAlertItem.intFrom(intI) Then intTimeNOWddhhmm += 70000
                                         If intTimeNOWddhhmm >= structAlertItem.intFrom(intI) And intTimeNOWddhhmm < (structAlertItem.intTo(0) + 70000) Then
                                             blnAlertTriggerTime = True
                                             Exit For

@@ -1,7 +1,7 @@
 Public Class MonitorTests
 
     <Fact>
-    Sub ANewAlertFileIsMailedOnceToTheOpenSubscriberOnly()
+    Sub ANewAlertFileIsMailedOnceToTheOpenSubscribersOnly()
         Dim strFolder As String = NewDataFolder()
         Dim strMaildir As String = Path.Combine(strFolder, "maildir")
         Dim strPassword As String = ""
@@ -16,10 +16,12 @@ Public Class MonitorTests
         File.WriteAllText(Path.Combine(strFolder, "Unit1", "[0000001]@Press", "Snapshot.txt"), "[0000001]" & vbCrLf & "running" & vbCrLf)
         File.WriteAllText(Path.Combine(strDay, Now.AddMinutes(-5).ToString("yyyyMMddHHmmss") & " ALERT Door open.txt"), "")
         EncryptString("test", "", strPassword)
-        ' The first window runs from today 00:00 to tomorrow 00:00, the second from tomorrow to the day after.
+        ' The first window runs from today 00:00 to tomorrow 00:00, the second from tomorrow to the day after,
+        ' the third from Saturday 23:59 across the week's end to today 23:59 (a whole week on a Saturday).
         File.WriteAllText(Path.Combine(strFolder, "Alerts.txt"), "127.0.0.1" & vbCrLf & intPort & vbCrLf & "False" & vbCrLf & "ops@example.com" & vbCrLf & strPassword & vbCrLf & vbCrLf &
                           "open@example.com /Unit1 ALERT Door open /" & strDayName(0) & " @0000 /" & strDayName(1) & " @0000" & vbCrLf &
-                          "closed@example.com /Unit1 ALERT Door open /" & strDayName(1) & " @0000 /" & strDayName(2) & " @0000" & vbCrLf)
+                          "closed@example.com /Unit1 ALERT Door open /" & strDayName(1) & " @0000 /" & strDayName(2) & " @0000" & vbCrLf &
+                          "wrap@example.com /Unit1 ALERT Door open /Sat @2359 /" & strDayName(0) & " @2359" & vbCrLf)
 
         Dim TrackerMonitor As Process = StartTrackerMonitor(strFolder)
         Dim frm As frmMain = ShowForm()
@@ -34,7 +36,7 @@ Public Class MonitorTests
             Dim strMails() As String = Directory.GetFiles(Path.Combine(strMaildir, "new"))
             Assert.Single(strMails)
             Dim strMail As String = File.ReadAllText(strMails(0))
-            Assert.Contains("X-RcptTo: open@example.com" & vbLf, strMail)
+            Assert.Contains("X-RcptTo: open@example.com, wrap@example.com" & vbLf, strMail)
             Assert.DoesNotContain("closed@example.com", strMail)
             Assert.Contains("Subject: Unit1 ALERT Door open", strMail)
             Assert.Contains("Press 1 @ ", strMail)
