@@ -59,7 +59,7 @@ Public Class frmMain
             ' The search returns tab-separated names. Removing ".txt" plus tab lets EndsWith test
             ' whether the last Tracker Monitor marker belongs to this machine and user.
             If str <> "" Then
-                str = str.Replace(".txt" & Chr(9), "")
+                str = str.Replace(".txt" & vbTab, "")
                 If str.EndsWith(Environment.MachineName & " (" & Environment.UserName & ")") Then
                     blnEditAlerts = True
                     If GetProcessWindowTitles("frmMain.frmMain_Load", str) Then
@@ -475,7 +475,7 @@ Public Class frmMain
                                                     ' is taken from the match up to the next tab in
                                                     ' strAllCommonNames.
                                                     intI = InStr(strAllCommonNames, strTrackerLineCommon)
-                                                    If intI Then strTrackerLineCommon = strAllCommonNames.Substring(intI - 1, InStr(intI, strAllCommonNames, Chr(9)) - intI)
+                                                    If intI Then strTrackerLineCommon = strAllCommonNames.Substring(intI - 1, InStr(intI, strAllCommonNames, vbTab) - intI)
 
                                                     dteTimed = Now()
                                                     dteFile = dteTimed.Date
@@ -492,7 +492,7 @@ Public Class frmMain
                                                     If Directory.Exists(strDriveLatest) Then
                                                         If GetFilesWithSearch("frmMain.tmrMonitor_Tick", strDriveLatest, "* ALERT *", strText) Then
                                                             If strText <> "" Then
-                                                                strBackupFilename = Chr(9) & strText
+                                                                strBackupFilename = vbTab & strText
                                                                 DeleteFiles("frmMain.tmrMonitor_Tick", strDriveLatest, "* ALERT *")
                                                             End If
                                                         End If
@@ -509,7 +509,7 @@ Public Class frmMain
                                                                 ' assumes the search result ends each name with a
                                                                 ' tab, as the ".txt" plus tab replacement in
                                                                 ' frmMain_Load also expects.
-                                                                strBackupFilename = strBackupFilename & IIf(strBackupFilename = "", Chr(9) & strText, strText)
+                                                                strBackupFilename = strBackupFilename & IIf(strBackupFilename = "", vbTab & strText, strText)
                                                                 DeleteFiles("frmMain.tmrMonitor_Tick", strDriveLatest, "* ALERT *")
                                                             End If
                                                         End If
@@ -539,7 +539,7 @@ Public Class frmMain
             'sort by timestamp (consolidated backup filenames)
             If strAllText <> "" Then
                 SortFiles("frmMain.tmrMonitor_Tick", strAllText, False, strAllText)
-                strAllOldSubdirectories = strAllText.Split(Chr(9))
+                strAllOldSubdirectories = strAllText.Split(vbTab)
 
                 For Each strLine In strAllOldSubdirectories
                     If strLine <> "" Then
@@ -655,7 +655,7 @@ Public Class frmMain
             btnAddAlert.Visible = True : btnDeleteAlert.Visible = True : btnSaveAlerts.Visible = True
             lstAlerts.Visible = True
             GetDirectories("frmMain.EditAlerts", strCurrentDirectory, strText)
-            strAllSubdirectories = strText.Split(Chr(9))
+            strAllSubdirectories = strText.Split(vbTab)
             For Each strTrackerUnit In strAllSubdirectories
                 If strTrackerUnit <> "" AndAlso File.Exists(strCurrentDirectory & strTrackerUnit & "\Fields.txt") Then
                     If ReadFile("frmMain.EditAlerts", strCurrentDirectory & strTrackerUnit & "\Fields.txt", strText) Then
