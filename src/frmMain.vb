@@ -310,7 +310,6 @@ Public Class frmMain
         Dim structAlertItem As structAlert
         Dim blnAlertTriggerTime As Boolean
         Dim blnAlertSent As Boolean
-        Dim dteTimed As Date
         Dim intTimeNOWddhhmm As Integer
 
         strText = "" : strTrackerLineCommon = ""
@@ -452,8 +451,7 @@ Public Class frmMain
                                     ' missing.
                                     If blnInitialEvent Then
                                         'find name of most current directory & delete any JMPs and TRIPs (may not have completed)
-                                        dteTimed = Now()
-                                        dteFile = dteTimed.Date
+                                        dteFile = Now().Date
                                         Do
                                             DatePathByDate("frmMain.tmrMonitor_Tick", dteFile, strText)
                                             strDriveLatest = strCurrentDirectory & strTrackerUnit & "\" & strTrackerLine & "\" & strText
@@ -477,8 +475,7 @@ Public Class frmMain
                                                     intI = InStr(strAllCommonNames, strTrackerLineCommon)
                                                     If intI Then strTrackerLineCommon = strAllCommonNames.Substring(intI - 1, InStr(intI, strAllCommonNames, vbTab) - intI)
 
-                                                    dteTimed = Now()
-                                                    dteFile = dteTimed.Date
+                                                    dteFile = Now().Date
                                                     strBackupFilename = ""
 
                                                     'JUMPED ALERT check
@@ -577,9 +574,8 @@ Public Class frmMain
                                 ' Encodes now the same way as intFrom and intTo. DayOfWeek counts
                                 ' Sunday as 0, so adding 1 lines it up with Sun = 1. Example:
                                 ' Tuesday 14:05 gives 3 * 10000 + 1405 = 31405.
-                                intTimeNOWddhhmm = (CInt(Now.DayOfWeek) + 1) * 10000 + (CInt(Now.Hour) * 100) + CInt(Now.Minute)
+                                intTimeNOWddhhmm = (CInt(Now.DayOfWeek) + 1) * 10000 + (Now.Hour * 100) + Now.Minute
                                 For intI = 0 To UBound(structAlertItem.intFrom)
-                                    strText = structAlertItem.intFrom(intI) & intTimeNOWddhhmm & structAlertItem.intTo(intI)
                                     ' Window i runs from intFrom(i) to intTo(i) when it starts
                                     ' before it ends. Both arrays are filled in Sun-to-Sat order,
                                     ' so a window that ends on an earlier weekday than it starts
