@@ -295,17 +295,17 @@ Public Class frmMain
         Static blnInitialEvent As Boolean = True
 
         Dim strAllSubdirectories() As String
-        Dim strAllOldSubdirectories() As String
+        Dim strAllAlertFilenames() As String
         Dim intI As Integer
         Dim strDisplay As String, strDisplayTimestamp As String
         Dim strText As String
         Dim strAllText As String
         Dim strTrackerUnit As String, strTrackerLine As String, strTrackerLineCommon As String
-        Dim strBackupFilename As String
+        Dim strAlertFilenames As String
         Dim msgText() As String
         Dim strLine As String
         Dim strF As String, strT As String
-        Dim strDriveLatest As String
+        Dim strDayDirectory As String
         Dim dteFile As Date
         Dim structAlertItem As structAlert
         Dim blnAlertTriggerTime As Boolean
@@ -313,7 +313,7 @@ Public Class frmMain
         Dim intTimeNOWddhhmm As Integer
 
         strText = "" : strTrackerLineCommon = ""
-        strDriveLatest = "" : strBackupFilename = ""
+        strDayDirectory = "" : strAlertFilenames = ""
         strAllText = "" : strDisplayTimestamp = ""
         strDisplay = ""
 
@@ -454,9 +454,9 @@ Public Class frmMain
                                         dteFile = Now().Date
                                         Do
                                             DatePathByDate("frmMain.tmrMonitor_Tick", dteFile, strText)
-                                            strDriveLatest = strCurrentDirectory & strTrackerUnit & "\" & strTrackerLine & "\" & strText
-                                            If Not Directory.Exists(strDriveLatest) Then Exit Do
-                                            DeleteFiles("frmMain.tmrMonitor_Tick", strDriveLatest, "* ALERT *")
+                                            strDayDirectory = strCurrentDirectory & strTrackerUnit & "\" & strTrackerLine & "\" & strText
+                                            If Not Directory.Exists(strDayDirectory) Then Exit Do
+                                            DeleteFiles("frmMain.tmrMonitor_Tick", strDayDirectory, "* ALERT *")
                                             dteFile = DateAdd(DateInterval.Day, -1, dteFile)
                                         Loop While strText <> "" Or DateDiff(DateInterval.Day, dteFile, Now().Date) < 2
                                     End If
@@ -476,49 +476,49 @@ Public Class frmMain
                                                     If intI Then strTrackerLineCommon = strAllCommonNames.Substring(intI - 1, InStr(intI, strAllCommonNames, vbTab) - intI)
 
                                                     dteFile = Now().Date
-                                                    strBackupFilename = ""
+                                                    strAlertFilenames = ""
 
                                                     'JUMPED ALERT check
                                                     DatePathByDate("frmMain.tmrMonitor_Tick", dteFile, strText)
-                                                    strDriveLatest = strCurrentDirectory & strTrackerUnit & "\" & strTrackerLine & "\" & strText
+                                                    strDayDirectory = strCurrentDirectory & strTrackerUnit & "\" & strTrackerLine & "\" & strText
                                                     ' Today's and yesterday's date directories are both
                                                     ' searched so files written just before midnight are
                                                     ' still picked up. ALERT files are deleted as soon
                                                     ' as they are collected, before any mail is sent, so
                                                     ' a failed or skipped send does not bring them back.
-                                                    If Directory.Exists(strDriveLatest) Then
-                                                        If GetFilesWithSearch("frmMain.tmrMonitor_Tick", strDriveLatest, "* ALERT *", strText) Then
+                                                    If Directory.Exists(strDayDirectory) Then
+                                                        If GetFilesWithSearch("frmMain.tmrMonitor_Tick", strDayDirectory, "* ALERT *", strText) Then
                                                             If strText <> "" Then
-                                                                strBackupFilename = vbTab & strText
-                                                                DeleteFiles("frmMain.tmrMonitor_Tick", strDriveLatest, "* ALERT *")
+                                                                strAlertFilenames = vbTab & strText
+                                                                DeleteFiles("frmMain.tmrMonitor_Tick", strDayDirectory, "* ALERT *")
                                                             End If
                                                         End If
                                                     End If
 
                                                     dteFile = DateAdd(DateInterval.Day, -1, dteFile)
                                                     DatePathByDate("frmMain.tmrMonitor_Tick", dteFile, strText)
-                                                    strDriveLatest = strCurrentDirectory & strTrackerUnit & "\" & strTrackerLine & "\" & strText
-                                                    If Directory.Exists(strDriveLatest) Then
-                                                        If GetFilesWithSearch("frmMain.tmrMonitor_Tick", strDriveLatest, "* ALERT *", strText) Then
+                                                    strDayDirectory = strCurrentDirectory & strTrackerUnit & "\" & strTrackerLine & "\" & strText
+                                                    If Directory.Exists(strDayDirectory) Then
+                                                        If GetFilesWithSearch("frmMain.tmrMonitor_Tick", strDayDirectory, "* ALERT *", strText) Then
                                                             If strText <> "" Then
                                                                 ' The list keeps one leading tab. Names from the
                                                                 ' second directory are appended as returned, which
                                                                 ' assumes the search result ends each name with a
                                                                 ' tab, as the ".txt" plus tab replacement in
                                                                 ' frmMain_Load also expects.
-                                                                strBackupFilename = strBackupFilename & IIf(strBackupFilename = "", vbTab & strText, strText)
-                                                                DeleteFiles("frmMain.tmrMonitor_Tick", strDriveLatest, "* ALERT *")
+                                                                strAlertFilenames = strAlertFilenames & IIf(strAlertFilenames = "", vbTab & strText, strText)
+                                                                DeleteFiles("frmMain.tmrMonitor_Tick", strDayDirectory, "* ALERT *")
                                                             End If
                                                         End If
                                                     End If
-                                                    If strBackupFilename <> "" Then
+                                                    If strAlertFilenames <> "" Then
                                                         ' The unit is inserted before "ALERT", and ".txt"
                                                         ' becomes "*" plus the common name. That "*" later
                                                         ' marks where the subject ends and turns into a line
                                                         ' break in the body.
-                                                        strBackupFilename = strBackupFilename.Replace("ALERT", strTrackerUnit & " ALERT")
-                                                        strBackupFilename = strBackupFilename.Replace(".txt", "*" & strTrackerLineCommon)
-                                                        strAllText = strAllText & strBackupFilename
+                                                        strAlertFilenames = strAlertFilenames.Replace("ALERT", strTrackerUnit & " ALERT")
+                                                        strAlertFilenames = strAlertFilenames.Replace(".txt", "*" & strTrackerLineCommon)
+                                                        strAllText = strAllText & strAlertFilenames
                                                     End If
                                                 End If
                                             End If
@@ -533,12 +533,12 @@ Public Class frmMain
 
             blnInitialEvent = False
 
-            'sort by timestamp (consolidated backup filenames)
+            'sort by timestamp (consolidated alert filenames)
             If strAllText <> "" Then
                 SortFiles("frmMain.tmrMonitor_Tick", strAllText, False, strAllText)
-                strAllOldSubdirectories = strAllText.Split(vbTab)
+                strAllAlertFilenames = strAllText.Split(vbTab)
 
-                For Each strLine In strAllOldSubdirectories
+                For Each strLine In strAllAlertFilenames
                     If strLine <> "" Then
                         strDisplay = strLine
                         ExtractTimestampPrefix("frmMain.tmrMonitor_Tick", strDisplay, strDisplayTimestamp)
@@ -644,7 +644,7 @@ Public Class frmMain
         Dim strTrackerUnit As String
         Dim strLine As String
         Dim strField As String
-        Dim strS() As String
+        Dim strFields() As String
         Dim msgText() As String
 
         Try
@@ -657,8 +657,8 @@ Public Class frmMain
                     If ReadFile("frmMain.EditAlerts", strCurrentDirectory & strTrackerUnit & "\Fields.txt", strText) Then
                         ' The split is on CR only, so lines may start with LF. Taking the text
                         ' from "ALERT" on drops that and anything before it.
-                        strS = strText.Split(vbCr)
-                        For Each strField In strS
+                        strFields = strText.Split(vbCr)
+                        For Each strField In strFields
                             If strField.Contains("ALERT") Then
                                 cmbAlerts.Items.Add(strTrackerUnit & Chr(32) & strField.Substring(InStr(strField, "ALERT") - 1, strField.Length - InStr(strField, "ALERT") + 1))
                             End If
