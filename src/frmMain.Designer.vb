@@ -54,15 +54,15 @@ Partial Class frmMain
         Me.btnCancel = New System.Windows.Forms.Button()
         Me.btnAdd = New System.Windows.Forms.Button()
         Me.btnClear = New System.Windows.Forms.Button()
-        Me.Label3 = New System.Windows.Forms.Label()
+        Me.lblTo = New System.Windows.Forms.Label()
         Me.cmbToMinutes = New System.Windows.Forms.ComboBox()
         Me.cmbToHour = New System.Windows.Forms.ComboBox()
-        Me.Label4 = New System.Windows.Forms.Label()
+        Me.lblToAt = New System.Windows.Forms.Label()
         Me.lstToWeekday = New System.Windows.Forms.ListBox()
         Me.lblFrom = New System.Windows.Forms.Label()
         Me.cmbFromMinutes = New System.Windows.Forms.ComboBox()
         Me.cmbFromHour = New System.Windows.Forms.ComboBox()
-        Me.Label2 = New System.Windows.Forms.Label()
+        Me.lblFromAt = New System.Windows.Forms.Label()
         Me.lstFromWeekday = New System.Windows.Forms.ListBox()
         Me.lblEmailAddress = New System.Windows.Forms.Label()
         Me.txtEmailAddress = New System.Windows.Forms.TextBox()
@@ -358,15 +358,15 @@ Partial Class frmMain
         Me.pnlAddAlert.Controls.Add(Me.btnCancel)
         Me.pnlAddAlert.Controls.Add(Me.btnAdd)
         Me.pnlAddAlert.Controls.Add(Me.btnClear)
-        Me.pnlAddAlert.Controls.Add(Me.Label3)
+        Me.pnlAddAlert.Controls.Add(Me.lblTo)
         Me.pnlAddAlert.Controls.Add(Me.cmbToMinutes)
         Me.pnlAddAlert.Controls.Add(Me.cmbToHour)
-        Me.pnlAddAlert.Controls.Add(Me.Label4)
+        Me.pnlAddAlert.Controls.Add(Me.lblToAt)
         Me.pnlAddAlert.Controls.Add(Me.lstToWeekday)
         Me.pnlAddAlert.Controls.Add(Me.lblFrom)
         Me.pnlAddAlert.Controls.Add(Me.cmbFromMinutes)
         Me.pnlAddAlert.Controls.Add(Me.cmbFromHour)
-        Me.pnlAddAlert.Controls.Add(Me.Label2)
+        Me.pnlAddAlert.Controls.Add(Me.lblFromAt)
         Me.pnlAddAlert.Controls.Add(Me.lstFromWeekday)
         Me.pnlAddAlert.Controls.Add(Me.lblEmailAddress)
         Me.pnlAddAlert.Controls.Add(Me.txtEmailAddress)
@@ -411,17 +411,17 @@ Partial Class frmMain
         Me.btnClear.Text = "Clear All"
         Me.btnClear.UseVisualStyleBackColor = True
         '
-        'Label3
+        'lblTo
         '
-        Me.Label3.BackColor = System.Drawing.Color.Silver
-        Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, CType((System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Italic), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label3.ForeColor = System.Drawing.Color.Black
-        Me.Label3.Location = New System.Drawing.Point(309, 67)
-        Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(193, 23)
-        Me.Label3.TabIndex = 1161
-        Me.Label3.Text = "To"
-        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblTo.BackColor = System.Drawing.Color.Silver
+        Me.lblTo.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, CType((System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Italic), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblTo.ForeColor = System.Drawing.Color.Black
+        Me.lblTo.Location = New System.Drawing.Point(309, 67)
+        Me.lblTo.Name = "lblTo"
+        Me.lblTo.Size = New System.Drawing.Size(193, 23)
+        Me.lblTo.TabIndex = 1161
+        Me.lblTo.Text = "To"
+        Me.lblTo.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'cmbToMinutes
         '
@@ -449,16 +449,16 @@ Partial Class frmMain
         Me.cmbToHour.Size = New System.Drawing.Size(49, 28)
         Me.cmbToHour.TabIndex = 1159
         '
-        'Label4
+        'lblToAt
         '
-        Me.Label4.AutoSize = True
-        Me.Label4.BackColor = System.Drawing.Color.Transparent
-        Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 18.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label4.Location = New System.Drawing.Point(357, 91)
-        Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(38, 29)
-        Me.Label4.TabIndex = 1158
-        Me.Label4.Text = "@"
+        Me.lblToAt.AutoSize = True
+        Me.lblToAt.BackColor = System.Drawing.Color.Transparent
+        Me.lblToAt.Font = New System.Drawing.Font("Microsoft Sans Serif", 18.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblToAt.Location = New System.Drawing.Point(357, 91)
+        Me.lblToAt.Name = "lblToAt"
+        Me.lblToAt.Size = New System.Drawing.Size(38, 29)
+        Me.lblToAt.TabIndex = 1158
+        Me.lblToAt.Text = "@"
         '
         'lstToWeekday
         '
@@ -510,16 +510,16 @@ Partial Class frmMain
         Me.cmbFromHour.Size = New System.Drawing.Size(49, 28)
         Me.cmbFromHour.TabIndex = 1154
         '
-        'Label2
+        'lblFromAt
         '
-        Me.Label2.AutoSize = True
-        Me.Label2.BackColor = System.Drawing.Color.Transparent
-        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 18.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label2.Location = New System.Drawing.Point(121, 91)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(38, 29)
-        Me.Label2.TabIndex = 1153
-        Me.Label2.Text = "@"
+        Me.lblFromAt.AutoSize = True
+        Me.lblFromAt.BackColor = System.Drawing.Color.Transparent
+        Me.lblFromAt.Font = New System.Drawing.Font("Microsoft Sans Serif", 18.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblFromAt.Location = New System.Drawing.Point(121, 91)
+        Me.lblFromAt.Name = "lblFromAt"
+        Me.lblFromAt.Size = New System.Drawing.Size(38, 29)
+        Me.lblFromAt.TabIndex = 1153
+        Me.lblFromAt.Text = "@"
         '
         'lstFromWeekday
         '
@@ -685,15 +685,15 @@ Partial Class frmMain
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents btnAdd As System.Windows.Forms.Button
     Friend WithEvents btnClear As System.Windows.Forms.Button
-    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lblTo As System.Windows.Forms.Label
     Friend WithEvents cmbToMinutes As System.Windows.Forms.ComboBox
     Friend WithEvents cmbToHour As System.Windows.Forms.ComboBox
-    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lblToAt As System.Windows.Forms.Label
     Friend WithEvents lstToWeekday As System.Windows.Forms.ListBox
     Friend WithEvents lblFrom As System.Windows.Forms.Label
     Friend WithEvents cmbFromMinutes As System.Windows.Forms.ComboBox
     Friend WithEvents cmbFromHour As System.Windows.Forms.ComboBox
-    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblFromAt As System.Windows.Forms.Label
     Friend WithEvents lstFromWeekday As System.Windows.Forms.ListBox
     Friend WithEvents lblEmailAddress As System.Windows.Forms.Label
     Friend WithEvents txtEmailAddress As System.Windows.Forms.TextBox
